@@ -11,6 +11,12 @@ namespace 变换图像
 {
 	public partial class Form1 : Form
 	{
+		private IContainer components;
+		private Button _Button2, _Button3, _Button4;
+		private Panel _Panel1, _Panel2;
+		private Bitmap pic1, pic2;
+		private int flag;
+
 		[STAThread]
 		public static void Main()
 		{
