@@ -366,6 +366,16 @@ namespace 打开保存图像
 			PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Normal;
 		}
 
+		private void MenuItem2_Click(object sender, System.EventArgs e)
+		{
+			// Cancelling the dialog leaves the shown picture as it is.
+			if (OpenFileDialog1.ShowDialog() != System.Windows.Forms.DialogResult.OK)
+			{
+				return;
+			}
+			PictureBox1.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName);
+		}
+
 		private void MenuItem3_Click(object sender, System.EventArgs e)
 		{
 			// The image is read before the dialog opens, so the picture box's image at that moment
