@@ -110,7 +110,7 @@ namespace 百叶窗效果
 			pic1 = new System.Drawing.Bitmap(g, w, h);
 			pic2 = new System.Drawing.Bitmap(w, h);
 			int k;
-			for (k = 0; k <= 8; k++)
+			for (k = 0; k <= 9; k++)
 			{
 				int i;
 				// Each pass copies one row in every stripe of ten. With h = 266, pass 0 copies
