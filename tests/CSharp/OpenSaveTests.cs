@@ -1,15 +1,22 @@
+using System;
 using System.Drawing;
 using System.Drawing.Imaging;
 using System.IO;
 using System.Windows.Forms;
 using Xunit;
 
-public class OpenSaveTests
+// Mono's file dialog makes thumbnails of the pictures in the folder it shows, on a thread of its
+// own that can hang or crash the run when the dialog closes meanwhile; so each picture is deleted
+// once it has been opened or checked, and no dialog shows one. The folder stays: the next dialog,
+// in this run or the next, starts in it (and, where it is gone, fails on a missing ~/Desktop).
+public class OpenSaveTests : IDisposable
 {
-    readonly string folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName;
+    readonly string folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "OpenSaveTests")).FullName;
 
-    // A 40 x 30 red .bmp in the test's own folder.
-    string Picture()
+    public void Dispose() => Array.ForEach(Directory.GetFiles(folder), File.Delete);
+
+    // Opens a 40 x 30 red .bmp through 文件 → 打开.
+    void Open(Form form)
     {
         string path = Path.Combine(folder, "red.bmp");
         using (var picture = new Bitmap(40, 30))
@@ -18,7 +25,9 @@ public class OpenSaveTests
                 graphics.Clear(Color.Red);
             picture.Save(path, ImageFormat.Bmp);
         }
-        return path;
+        Ui.Answer(path, "Open");
+        Choose(form, 0);
+        File.Delete(path);
     }
 
     static 打开保存图像.Form1 Start()
@@ -38,12 +47,11 @@ public class OpenSaveTests
     {
         using (Form form = Start())
         {
-            Ui.Answer(Picture(), "Cancel");
+            Ui.Answer(Path.Combine(folder, "red.bmp"), "Cancel");
             Choose(form, 0);
             Assert.Null(Box(form).Image);
 
-            Ui.Answer(Picture(), "Open");
-            Choose(form, 0);
+            Open(form);
             Assert.Equal(new Size(40, 30), Box(form).Image.Size);
             Assert.True(Ui.Is(Color.Red, Ui.Shown(Box(form)).GetPixel(20, 15)));
         }
@@ -54,8 +62,7 @@ public class OpenSaveTests
     {
         using (Form form = Start())
         {
-            Ui.Answer(Picture(), "Open");
-            Choose(form, 0);
+            Open(form);
             PictureBox box = Box(form);
             Point middle = new Point(box.ClientSize.Width / 2, box.ClientSize.Height / 2);
             Point far = new Point(box.ClientSize.Width * 3 / 4, box.ClientSize.Height * 3 / 4);
@@ -88,8 +95,7 @@ public class OpenSaveTests
             Choose(form, 4);
             Assert.False(File.Exists(saved));
 
-            Ui.Answer(Picture(), "Open");
-            Choose(form, 0);
+            Open(form);
             Ui.Answer(saved, "Cancel");
             Choose(form, 4);
             Assert.False(File.Exists(saved));

@@ -1,4 +1,4 @@
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: CollectionBehavior(DisableTestParallelization:=True, MaxParallelThreads:=1)>
 
 ' Shows a form, presses one of its buttons as a user would and reads back from the screen what
 ' the form then shows in its picture box.
