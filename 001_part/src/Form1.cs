@@ -225,9 +225,9 @@ public class Form1 : System.Windows.Forms.Form
 
     private void Timer1_Tick(object sender, EventArgs e)
     {
-        if (p.X > checked(Location.X + 100))
+        if (p.X > 100)
             p.X = 0;
-        if (p.Y > checked(Location.Y + 100))
+        if (p.Y > 100)
             p.Y = 0;
         p.X = checked(p.X + 10);
         p.Y = checked(p.Y + 10);

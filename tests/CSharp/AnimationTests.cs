@@ -10,6 +10,9 @@ public class AnimationTests
     {
         using (var form = new 动画效果.Form1())
         {
+            // Away from the screen's corner, so that the wrap must not follow the form's position.
+            form.StartPosition = FormStartPosition.Manual;
+            form.Location = new Point(400, 300);
             form.Show();
             var box = (PictureBox)form.Controls["PictureBox1"];
             Image[] frames = new[] { "PictureBox4", "PictureBox2", "PictureBox3" }
@@ -26,8 +29,8 @@ public class AnimationTests
                     Assert.Equal(new Point(10 * (tick + 1), 10 * (tick + 1)), now);
                 else if (now.X < last.X)
                 {
-                    // It wraps back once it has passed 100 px right of the form's position.
-                    Assert.InRange(last.X, form.Location.X + 101, form.Location.X + 110);
+                    // It wraps back once it has passed 100 px, still inside the window.
+                    Assert.InRange(last.X, 101, 110);
                     Assert.Equal(10, now.X);
                     break;
                 }
