@@ -11,6 +11,7 @@ namespace 打开保存图像
 		/// <summary>
 		/// Starts the message loop. The application ends when this form closes.
 		/// </summary>
+		[STAThread]
 		public static void Main()
 		{
 			Application.Run(new Form1());
