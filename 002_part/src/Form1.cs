@@ -258,6 +258,7 @@ namespace 变换图像
 			// FromFile throws during Load.
 			Image image = System.Drawing.Image.FromFile("Water lilies.jpg");
 			pic1 = new Bitmap(image, Panel1.Width, Panel1.Height);
+			image.Dispose();
 			// pic2 starts as a copy of pic1, so the transforms change only the working copy and
 			// Panel1 keeps the original.
 			pic2 = new Bitmap(pic1);
@@ -302,7 +303,8 @@ namespace 变换图像
 					// The result replaces pic2, so each press transforms the previous result: two
 					// flips restore the original orientation, and flip then mirror gives a
 					// 180-degree rotation.
-					pic2 = new Bitmap(image);
+					pic2.Dispose();
+					pic2 = image;
 					break;
 				}
 			case 2:
@@ -320,7 +322,8 @@ namespace 变换图像
 						}
 					}
 					graphics.DrawImage(image, 0, 0);
-					pic2 = new Bitmap(image);
+					pic2.Dispose();
+					pic2 = image;
 					break;
 				}
 			}
