@@ -106,6 +106,8 @@ namespace 百叶窗效果
 			// reveal.
 			Panel1.BackgroundImage = null;
 
+			pic1?.Dispose();
+			pic2?.Dispose();
 			// Scaling to w by h keeps every GetPixel index within the bitmap.
 			pic1 = new System.Drawing.Bitmap(g, w, h);
 			pic2 = new System.Drawing.Bitmap(w, h);
