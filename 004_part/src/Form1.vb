@@ -23,6 +23,7 @@ Public Class Form1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Lines drawn through CreateGraphics are not kept; Refresh clears earlier drawing and any
         ' repaint erases them.
+        If g IsNot Nothing Then g.Dispose()
         g = PictureBox1.CreateGraphics
         PictureBox1.Refresh()
         Call setdate(6)
@@ -80,6 +81,7 @@ Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         PictureBox1.Refresh()
+        If g IsNot Nothing Then g.Dispose()
         g = PictureBox1.CreateGraphics
 
         Const rsize = 500, xx = 200, yy = 150
