@@ -35,6 +35,7 @@ Public Class Form1
         n = 8
         thx = 0.2
         PictureBox1.Refresh()
+        flag = 0
         f1(0) = h
         f2(0) = h
         f3(0) = h
@@ -86,6 +87,7 @@ Public Class Form1
         point2.Y = y1
         g = PictureBox1.CreateGraphics()
         g.DrawLine(pen1, point1, point2)
+        g.Dispose()
         point1 = point2
     End Sub
     Private Sub rotx()
@@ -111,6 +113,7 @@ Public Class Form1
         Dim xa, xb, ya, yb, c As Int32
         Dim xbeg, xend, ybeg, yend, xdelta, ydelta, e1, i As Int32
         PictureBox1.Refresh()
+        If g IsNot Nothing Then g.Dispose()
         g = PictureBox1.CreateGraphics()
         a = PI / 16
         xbeg = -3
@@ -155,6 +158,7 @@ Public Class Form1
         Dim i, R1 As Int32
         Dim x1(600) As Int32, y1(600) As Int32
         PictureBox1.Refresh()
+        If g IsNot Nothing Then g.Dispose()
         g = PictureBox1.CreateGraphics()
 
         delta = PI / 4 '旋转角
