@@ -47,14 +47,7 @@ public class Form1 : System.Windows.Forms.Form
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
         {
-            if (_PictureBox1 is not null)
-            {
-            }
-
             _PictureBox1 = value;
-            if (_PictureBox1 is not null)
-            {
-            }
         }
     }
 
@@ -69,14 +62,7 @@ public class Form1 : System.Windows.Forms.Form
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
         {
-            if (_PictureBox2 is not null)
-            {
-            }
-
             _PictureBox2 = value;
-            if (_PictureBox2 is not null)
-            {
-            }
         }
     }
 
@@ -91,14 +77,7 @@ public class Form1 : System.Windows.Forms.Form
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
         {
-            if (_PictureBox3 is not null)
-            {
-            }
-
             _PictureBox3 = value;
-            if (_PictureBox3 is not null)
-            {
-            }
         }
     }
 
@@ -137,14 +116,7 @@ public class Form1 : System.Windows.Forms.Form
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
         {
-            if (_PictureBox4 is not null)
-            {
-            }
-
             _PictureBox4 = value;
-            if (_PictureBox4 is not null)
-            {
-            }
         }
     }
 
@@ -233,8 +205,6 @@ public class Form1 : System.Windows.Forms.Form
         p.Y = checked(p.Y + 10);
 
         PictureBox1.Location = p;
-
-        PictureBox1.Image = PictureBox1.Image;
 
         ret = n % 3;
         switch (ret)
