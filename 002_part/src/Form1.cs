@@ -1,10 +1,8 @@
-using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.ComponentModel;
 using System.Diagnostics;
 using System.Drawing;
-using System.Drawing.Imaging;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 namespace 变换图像
@@ -37,10 +35,9 @@ namespace 变换图像
 		{
 			if (disposing)
 			{
-				IContainer container = components;
-				if (container != null)
+				if (components != null)
 				{
-					container.Dispose();
+					components.Dispose();
 				}
 			}
 			base.Dispose(disposing);
@@ -57,17 +54,14 @@ namespace 变换图像
 			{
 				// Each setter detaches the handler from the old control before attaching it to the
 				// new one, so reassignment never leaves duplicate or stale subscriptions.
-				EventHandler value2 = Button2_Click;
-				Button button = _Button2;
-				if (button != null)
+				if (_Button2 != null)
 				{
-					button.Click -= value2;
+					_Button2.Click -= Button2_Click;
 				}
 				_Button2 = value;
-				button = _Button2;
-				if (button != null)
+				if (_Button2 != null)
 				{
-					button.Click += value2;
+					_Button2.Click += Button2_Click;
 				}
 			}
 		}
@@ -77,17 +71,14 @@ namespace 变换图像
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				EventHandler value2 = Button3_Click;
-				Button button = _Button3;
-				if (button != null)
+				if (_Button3 != null)
 				{
-					button.Click -= value2;
+					_Button3.Click -= Button3_Click;
 				}
 				_Button3 = value;
-				button = _Button3;
-				if (button != null)
+				if (_Button3 != null)
 				{
-					button.Click += value2;
+					_Button3.Click += Button3_Click;
 				}
 			}
 			get
@@ -101,17 +92,14 @@ namespace 变换图像
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				EventHandler value2 = Button4_Click;
-				Button button = _Button4;
-				if (button != null)
+				if (_Button4 != null)
 				{
-					button.Click -= value2;
+					_Button4.Click -= Button4_Click;
 				}
 				_Button4 = value;
-				button = _Button4;
-				if (button != null)
+				if (_Button4 != null)
 				{
-					button.Click += value2;
+					_Button4.Click += Button4_Click;
 				}
 			}
 			get
@@ -129,17 +117,14 @@ namespace 变换图像
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				PaintEventHandler value2 = Panel1_Paint1;
-				Panel panel = _Panel1;
-				if (panel != null)
+				if (_Panel1 != null)
 				{
-					panel.Paint -= value2;
+					_Panel1.Paint -= Panel1_Paint1;
 				}
 				_Panel1 = value;
-				panel = _Panel1;
-				if (panel != null)
+				if (_Panel1 != null)
 				{
-					panel.Paint += value2;
+					_Panel1.Paint += Panel1_Paint1;
 				}
 			}
 		}
@@ -149,17 +134,14 @@ namespace 变换图像
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				PaintEventHandler value2 = Panel2_Paint;
-				Panel panel = _Panel2;
-				if (panel != null)
+				if (_Panel2 != null)
 				{
-					panel.Paint -= value2;
+					_Panel2.Paint -= Panel2_Paint;
 				}
 				_Panel2 = value;
-				panel = _Panel2;
-				if (panel != null)
+				if (_Panel2 != null)
 				{
-					panel.Paint += value2;
+					_Panel2.Paint += Panel2_Paint;
 				}
 			}
 			get
@@ -176,54 +158,33 @@ namespace 变换图像
 			Panel1 = new Panel();
 			Panel2 = new Panel();
 			SuspendLayout();
-			Button button = Button2;
-			Point location = new Point(88, 232);
-			button.Location = location;
+			Button2.Location = new Point(88, 232);
 			Button2.Name = "Button2";
-			button = Button2;
-			Size size = new Size(64, 24);
-			button.Size = size;
+			Button2.Size = new Size(64, 24);
 			Button2.TabIndex = 3;
 			Button2.Text = "翻  转";
-			button = Button3;
-			location = new Point(216, 232);
-			button.Location = location;
+			Button3.Location = new Point(216, 232);
 			Button3.Name = "Button3";
-			button = Button3;
-			size = new Size(64, 24);
-			button.Size = size;
+			Button3.Size = new Size(64, 24);
 			Button3.TabIndex = 4;
 			Button3.Text = "镜  像";
-			button = Button4;
-			location = new Point(328, 232);
-			button.Location = location;
+			Button4.Location = new Point(328, 232);
 			Button4.Name = "Button4";
-			button = Button4;
-			size = new Size(56, 24);
-			button.Size = size;
+			Button4.Size = new Size(56, 24);
 			Button4.TabIndex = 5;
 			Button4.Text = "退  出";
 			Panel1.BorderStyle = BorderStyle.Fixed3D;
-			Panel panel = Panel1;
-			location = new Point(24, 16);
-			panel.Location = location;
+			Panel1.Location = new Point(24, 16);
 			Panel1.Name = "Panel1";
-			panel = Panel1;
-			size = new Size(200, 184);
-			panel.Size = size;
+			Panel1.Size = new Size(200, 184);
 			Panel1.TabIndex = 10;
 			Panel2.BorderStyle = BorderStyle.Fixed3D;
-			panel = Panel2;
-			location = new Point(248, 16);
-			panel.Location = location;
+			Panel2.Location = new Point(248, 16);
 			Panel2.Name = "Panel2";
-			panel = Panel2;
-			size = new Size(208, 184);
-			panel.Size = size;
+			Panel2.Size = new Size(208, 184);
 			Panel2.TabIndex = 11;
 			AutoScaleBaseSize = new Size(5, 13);
-			size = new Size(464, 286);
-			ClientSize = size;
+			ClientSize = new Size(464, 286);
 			Controls.Add(Panel2);
 			Controls.Add(Panel1);
 			Controls.Add(Button4);
@@ -271,13 +232,11 @@ namespace 变换图像
 
 		private void Panel1_Paint1(object sender, PaintEventArgs e)
 		{
-			Graphics graphics = e.Graphics;
-			graphics.DrawImage(pic1, 0, 0);
+			e.Graphics.DrawImage(pic1, 0, 0);
 		}
 
 		private void Panel2_Paint(object sender, PaintEventArgs e)
 		{
-			Color color = default(Color);
 			Graphics graphics = e.Graphics;
 			int width = Panel2.Width;
 			// flag is reset to 0 below, so a repaint from resizing, uncovering or minimizing only
@@ -287,16 +246,13 @@ namespace 变换图像
 			case 1:
 				{
 					Bitmap image = new Bitmap(width, width);
-					int num = checked(width - 1);
-					for (int i = 0; i <= num; i++)
+					for (int i = 0; i < width; i++)
 					{
-						int num2 = checked(width - 1);
-						for (int j = 0; j <= num2; j++)
+						for (int j = 0; j < width; j++)
 						{
-							color = pic2.GetPixel(i, j);
 							// Row j moves to width-1-j: with width 200, row 0 goes to 199 and row
 							// 199 to 0.
-							image.SetPixel(i, checked(width - 1 - j), color);
+							image.SetPixel(i, checked(width - 1 - j), pic2.GetPixel(i, j));
 						}
 					}
 					graphics.DrawImage(image, 0, 0);
@@ -310,15 +266,12 @@ namespace 变换图像
 			case 2:
 				{
 					Bitmap image = new Bitmap(width, width);
-					int num = checked(width - 1);
-					for (int k = 0; k <= num; k++)
+					for (int k = 0; k < width; k++)
 					{
-						int num2 = checked(width - 1);
-						for (int l = 0; l <= num2; l++)
+						for (int l = 0; l < width; l++)
 						{
-							color = pic2.GetPixel(k, l);
 							// Column k moves to width-1-k, mirroring left to right.
-							image.SetPixel(checked(width - k - 1), l, color);
+							image.SetPixel(checked(width - k - 1), l, pic2.GetPixel(k, l));
 						}
 					}
 					graphics.DrawImage(image, 0, 0);
