@@ -40,7 +40,6 @@ namespace 打开保存图像
 			}
 			base.Dispose(disposing);
 		}
-        #region VB2CS Class Form1
         #region Members
             private System.ComponentModel.IContainer components;
             private System.Windows.Forms.PictureBox _PictureBox1;
@@ -399,6 +398,5 @@ namespace 打开保存图像
             Microsoft.VisualBasic.CompilerServices.ProjectData.EndApp();
 		}
         #endregion
-        #endregion VB2CS 
 	} // End of Class Form1
 } // End of Namespace 打开保存图像
