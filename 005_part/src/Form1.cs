@@ -12,7 +12,7 @@ namespace 百叶窗效果
 		private System.Windows.Forms.Panel _Panel1;
 		private int h;
 		private int w;
-		System.Drawing.Image g;
+		System.Drawing.Image image;
 		private System.Drawing.Bitmap pic1;
 		private System.Drawing.Bitmap pic2;
 		public static void Main()
@@ -92,16 +92,13 @@ namespace 百叶窗效果
 		{
 			h = Panel1.Height;
 			w = Panel1.Width;
-			g = System.Drawing.Image.FromFile("sunset.jpg");
-			System.Drawing.Bitmap xx = new System.Drawing.Bitmap(g, w, h);
-			Panel1.BackgroundImage = xx;
+			image = System.Drawing.Image.FromFile("sunset.jpg");
+			Panel1.BackgroundImage = new System.Drawing.Bitmap(image, w, h);
 		}
 
 		private void Panel1_Paint(object sender, System.Windows.Forms.PaintEventArgs e)
 		{
 			Graphics Gra = e.Graphics;
-			System.Drawing.Color q;
-			q = new   System.Drawing.Color();
 			// Clearing the background stops the finished picture from showing underneath the
 			// reveal.
 			Panel1.BackgroundImage = null;
@@ -109,7 +106,7 @@ namespace 百叶窗效果
 			pic1?.Dispose();
 			pic2?.Dispose();
 			// Scaling to w by h keeps every GetPixel index within the bitmap.
-			pic1 = new System.Drawing.Bitmap(g, w, h);
+			pic1 = new System.Drawing.Bitmap(image, w, h);
 			pic2 = new System.Drawing.Bitmap(w, h);
 			int k;
 			for (k = 0; k <= 9; k++)
@@ -122,8 +119,7 @@ namespace 百叶窗效果
 					int l;
 					for (l = 0; l <= (w - 1); l++)
 					{
-						q = pic1.GetPixel(l, i);
-						pic2.SetPixel(l, i, q);
+						pic2.SetPixel(l, i, pic1.GetPixel(l, i));
 					}
 				}
 				// pic2 keeps every row copied so far, so each draw shows the blinds a little more
