@@ -26,7 +26,7 @@ Public Class Form1
         If g IsNot Nothing Then g.Dispose()
         g = PictureBox1.CreateGraphics
         PictureBox1.Refresh()
-        Call setdate(6)
+        Call setdata(6)
         Call snow(200.0, 180.0, 6, 6, 80.0, 0.34)
     End Sub
     Private Sub Sixth(ByVal x, ByVal y, ByVal n, ByVal s)
@@ -67,7 +67,7 @@ Public Class Form1
     ''' <summary>
     ''' n must not exceed Max (20), the upper bound of dx and dy.
     ''' </summary>
-    Private Sub setdate(ByVal n)
+    Private Sub setdata(ByVal n)
         Dim i As Integer
         Dim dga As Double
         dx(0) = 0 : dy(0) = 0
