@@ -119,12 +119,12 @@ namespace 变换图像
 			{
 				if (_Panel1 != null)
 				{
-					_Panel1.Paint -= Panel1_Paint1;
+					_Panel1.Paint -= Panel1_Paint;
 				}
 				_Panel1 = value;
 				if (_Panel1 != null)
 				{
-					_Panel1.Paint += Panel1_Paint1;
+					_Panel1.Paint += Panel1_Paint;
 				}
 			}
 		}
@@ -230,7 +230,7 @@ namespace 变换图像
 			ProjectData.EndApp();
 		}
 
-		private void Panel1_Paint1(object sender, PaintEventArgs e)
+		private void Panel1_Paint(object sender, PaintEventArgs e)
 		{
 			e.Graphics.DrawImage(pic1, 0, 0);
 		}
